@@ -1,0 +1,274 @@
+Imports System.Windows.Forms.DataVisualization.Charting
+
+Partial Class WaterBalanceForm
+
+#Region "Declarations"
+
+    ' Public fields
+    Public Title As String
+    Private capacityText As String
+    Public BaseValue As Decimal
+    Public UseAbsoluteReserve As Boolean
+    Public MonthNames() As String
+    Public StartMonth As Integer
+    Public IsSaturated As Boolean
+    Public Saturation As Decimal
+    Public Reserve As Decimal
+    Public YearLabels() As String
+    Public WiltingPoint As Decimal
+    Public FieldCapacityPercent As Decimal
+    Public ResultValue As Decimal
+    Public SoilName As String
+    Public ExportPath As String
+    Public SelectedItem As Object
+    Public DefaultValue As Object
+    Public ExtraData As Object
+    Private selectedMonth As Short
+    Private monthlyTable As Dictionary(Of String, String)
+    Public MonthlyValues As Dictionary(Of String, String)
+    Public Records As List(Of MonthlyRecord)
+
+    ' Private field
+    Private isInitialized As Boolean
+    Private isModified As Boolean
+    Private minValue As Decimal
+    Private maxValue As Decimal
+    Private intervalValue As Decimal
+    Private reservePoint As Decimal
+    Private reserveRate As Decimal
+    Private fieldCapacity As Decimal
+    Private monthlyAllocation As Decimal
+    Private accumulatedAllocation As Decimal
+    Private isCalculated As Boolean
+    Private saturationEditing As Boolean
+    Private isLoading As Boolean
+
+#End Region
+
+#Region "FormEvents"
+
+    Private Sub TabControl1_Selected(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.Selected
+        If TabControl1.SelectedTab Is TabPageData Then
+
+        ElseIf TabControl1.SelectedTab Is TabPageGraph Then
+            ' The series are rebuilt on every switch to the graph tab, so columns added since the
+            ' last visit appear.
+            Call Me.SetMonthRange(DataGridView.ColumnCount, DataGridView.RowCount)
+            Call WaterBalanceForm.FormatChartAxis(ChartISBH, StartMonth)
+        End If
+    End Sub
+
+    Private Sub DataGridView_Sorted(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView.Sorted
+
+    End Sub
+
+    Private Sub DataGridView_CellValidating(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellValidatingEventArgs) Handles DataGridView.CellValidating
+        ' Column 0 is never validated.
+        If e.ColumnIndex = 0 Then Exit Sub
+    End Sub
+
+    Private Sub DataGridView_CellValueChanged(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles DataGridView.CellValueChanged
+
+    End Sub
+
+    Private Sub DataGridView_UserDeletedRow(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView.UserDeletedRow
+        Call RefreshGrid()
+    End Sub
+
+    Private Sub DataGridView_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles DataGridView.KeyPress
+        ' The decimal key is compared with the first character of the current culture's separator,
+        ' and that key passes. Digits and control keys such as Backspace also pass; every other
+        ' key is swallowed.
+        If e.KeyChar = CChar(Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator) Then
+        ElseIf Not IsNumeric(e.KeyChar) AndAlso Not Char.IsControl(e.KeyChar) Then
+            e.Handled = True
+        End If
+    End Sub
+
+    Private Sub DataGridView_RowHeadersWidthChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView.RowHeadersWidthChanged
+
+    End Sub
+
+    Private Sub ComboBoxMes_DropDown(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxMes.DropDown
+
+    End Sub
+
+    Private Sub ComboBoxMes_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles ComboBoxMes.KeyPress
+        ' Swallowing every key means the month can only be chosen from the list, not typed.
+        e.Handled = True
+    End Sub
+
+    Private Sub TextBoxTporCientoSaturacion_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxTporCientoSaturacion.GotFocus
+        saturationEditing = True
+    End Sub
+
+    Private Sub Double_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxTporCientoSaturacion.KeyPress
+        If e.KeyChar = CChar(Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator) Then
+        ElseIf Not IsNumeric(e.KeyChar) AndAlso Not Char.IsControl(e.KeyChar) Then
+            e.Handled = True
+        End If
+    End Sub
+
+    ''' <summary>
+    ''' saturationEditing stays True when focus leaves with non-numeric text, so it is cleared only
+    ''' by a numeric value.
+    ''' </summary>
+    Private Sub TextBoxTporCientoSaturacion_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxTporCientoSaturacion.LostFocus
+        If Not IsNumeric(TextBoxTporCientoSaturacion.Text) Then
+            Exit Sub
+        End If
+
+        saturationEditing = False
+    End Sub
+
+    Private Sub GroupBoxReserva_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles GroupBoxReserva.GotFocus
+
+    End Sub
+
+    Private Sub TextBoxCDC_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxCDC.GotFocus
+
+    End Sub
+
+    Private Sub TextBoxCDC_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxCDC.LostFocus
+        ' Skips the chart rebuild until the form is initialized.
+        If Not isInitialized Then Exit Sub
+        Call Me.SetMonthRange(DataGridView.RowCount, DataGridView.ColumnCount)
+        capacityText = TextBoxCDC.Text
+    End Sub
+
+    Private Sub radioButtonGuardado()
+        Dim valor As Boolean
+        ' If neither radio button is checked, valor keeps its default False and is saved the same
+        ' as the percentage option.
+        If Me.RadioButtonTantoPorCientoCDC.Checked = True Then
+            valor = False
+        ElseIf Me.RadioButtonValorAbsolutoReserva.Checked = True Then
+            valor = True
+        Else
+
+        End If
+        My.Settings.radioButton = valor
+        My.Settings.Save()
+    End Sub
+
+#End Region
+
+#Region "Listbox And Combobox functions"
+    ''' <summary>
+    ''' selectedMonth is the 1-based position of the first item equal to the selection, so the third
+    ''' item gives 3. With no selection the loop never exits early, and the value becomes
+    ''' Items.Count.
+    ''' </summary>
+    Private Sub ComboBoxMes_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles ComboBoxMes.SelectedIndexChanged
+        Dim cont As Short = 0
+        For Each i As Object In Me.ComboBoxMes.Items
+            cont += 1
+            If i.Equals(ComboBoxMes.SelectedItem) Then Exit For
+        Next
+        selectedMonth = cont
+    End Sub
+#End Region
+
+#Region "FormFunctions"
+
+    Private Sub RemoveRowsFrom(ByVal startIndex As Integer)
+        ' Runs RowCount - startIndex times and always removes at startIndex, because each removal
+        ' shifts the next row up into that index. Nothing is removed when startIndex >= RowCount.
+        For i As Integer = DataGridView.RowCount - 1 To startIndex Step -1
+            DataGridView.Rows.RemoveAt(startIndex)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Clears every series and adds one line series per grid column from index 1 on, so series i -
+    ''' 1 always pairs with column i. Column 0 never gets a series.
+    ''' </summary>
+    Public Sub SetMonthRange(ByVal startIndex As Integer, ByVal endIndex As Integer)
+        ChartISBH.Series.Clear()
+        For i As Integer = 1 To DataGridView.Columns.Count - 1
+            ChartISBH.Series.Add(DataGridView.Columns(i).Name)
+            ' Color.FromArgb(Int32) takes alpha from the top byte, which is 0 for small products,
+            ' so the outer call forces it opaque. For i = 1, 125789 gives RGB (1, 235, 93); for i
+            ' = 2, 251578 gives (3, 214, 186).
+            ChartISBH.Series(i - 1).Color = Color.FromArgb(255, Color.FromArgb(i * 125789))
+            ChartISBH.Series(i - 1).ChartType = DataVisualization.Charting.SeriesChartType.Line
+        Next
+    End Sub
+
+#Region "Chart Functions"
+    ''' <summary>
+    ''' This only touches ChartAreas(0), so the chart must have at least one area.
+    ''' </summary>
+    Public Shared Sub FormatChartAxis(ByRef targetChart As Chart, ByRef firstMonth As Integer)
+        targetChart.ChartAreas(0).AxisY.Minimum = 0
+        targetChart.ChartAreas(0).AxisX.Minimum = 0
+        targetChart.ChartAreas(0).AxisY.Interval = 10
+        ' Hides the label at the end of the Y axis, which starts at 0 and steps by 10.
+        targetChart.ChartAreas(0).AxisY.LabelStyle.IsEndLabelVisible = False
+        targetChart.ChartAreas(0).CursorY.IsUserEnabled = True
+        targetChart.ChartAreas(0).CursorX.IsUserEnabled = True
+    End Sub
+
+#End Region
+
+#End Region
+
+#Region "MenuItemsEvents"
+    Private Sub MenuItemActivar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemActivar.Click
+
+    End Sub
+
+    Private Sub MenuItemNuevo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemNuevo.Click
+
+    End Sub
+
+    Private Sub MenuItemAbrir_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemAbrir.Click
+
+    End Sub
+
+    Private Sub MenuItemGuardarComo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemGuardarComo.Click
+
+    End Sub
+
+    Private Sub MenuItemExportarXML_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemExportarXML.Click
+
+    End Sub
+
+    Private Sub MenuItemExportarE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemExportarE.Click
+
+    End Sub
+
+    Private Sub MenuItemSalir_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemSalir.Click
+        Me.Close()
+    End Sub
+
+    Private Sub MenuItemManual_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemManual.Click
+
+    End Sub
+
+    Private Sub MenuItemBuy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemBuy.Click
+
+    End Sub
+
+    Private Sub MenuItemCreditos_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemCreditos.Click
+
+    End Sub
+#End Region
+
+#Region "FormMethods"
+
+    Private Sub ButtonCalcular_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonCalcular.Click
+
+    End Sub
+
+    Private Sub HandleSorted(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DataGridView.Sorted
+
+    End Sub
+
+    Private Sub HandleEvent(ByVal sender As System.Object, ByVal e As System.EventArgs)
+
+    End Sub
+
+#End Region
+
+End Class
