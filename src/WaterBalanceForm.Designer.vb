@@ -19,7 +19,163 @@ Partial Class WaterBalanceForm
 
     <System.Diagnostics.DebuggerStepThrough()> _
     Private Sub InitializeComponent()
-        Me.DataGridView = New System.Windows.Forms.DataGridView()
+        Me.MainMenu = New MenuStrip()
+        Me.MenuItemArchivo = New ToolStripMenuItem()
+        Me.MenuItemNuevo = New ToolStripMenuItem()
+        Me.MenuItemAbrir = New ToolStripMenuItem()
+        Me.toolStripSeparator = New ToolStripSeparator()
+        Me.MenuItemGuardarComo = New ToolStripMenuItem()
+        Me.MenuItemGuardarGraficoComo = New ToolStripMenuItem()
+        Me.MenuItemExportar = New ToolStripMenuItem()
+        Me.MenuItemExportarE = New ToolStripMenuItem()
+        Me.MenuItemExportarXML = New ToolStripMenuItem()
+        Me.toolStripSeparator1 = New ToolStripSeparator()
+        Me.MenuItemSalir = New ToolStripMenuItem()
+        Me.MenuItemAyuda = New ToolStripMenuItem()
+        Me.MenuItemManual = New ToolStripMenuItem()
+        Me.MenuItemBuy = New ToolStripMenuItem()
+        Me.MenuItemActivar = New ToolStripMenuItem()
+        Me.toolStripSeparator5 = New ToolStripSeparator()
+        Me.MenuItemCreditos = New ToolStripMenuItem()
+        Me.TabControl1 = New TabControl()
+        Me.TabPageData = New TabPage()
+        Me.TabPageGraph = New TabPage()
+        Me.LabelHeader = New Label()
+        Me.DataGridView = New DataGridView()
+        Me.LabelCapacidadCampo = New Label()
+        Me.TextBoxCDC = New TextBox()
+        Me.GroupBoxReserva = New GroupBox()
+        Me.RadioButtonValorAbsolutoReserva = New RadioButton()
+        Me.LabelValorAbsoluto = New Label()
+        Me.TextBoxReservaInicioAno = New TextBox()
+        Me.RadioButtonTantoPorCientoCDC = New RadioButton()
+        Me.LabelTantoporcientoCDC = New Label()
+        Me.TextBoxTporCientoSaturacion = New TextBox()
+        Me.CheckBoxSS = New CheckBox()
+        Me.LabelPrimerMes = New Label()
+        Me.ComboBoxMes = New ComboBox()
+        Me.ButtonCalcular = New Button()
+        Me.TextBoxDebugger = New TextBox()
+        Me.ChartISBH = New DataVisualization.Charting.Chart()
+        Me.CheckBoxGraphRangeArea = New CheckBox()
+        Me.CheckBoxShowLegend = New CheckBox()
+        Me.CheckBoxLabelYValues = New CheckBox()
+        Me.OpenFileDialog = New OpenFileDialog()
+        Me.SaveFileDialog = New SaveFileDialog()
+        '
+        'MainMenu
+        '
+        Me.MainMenu.Items.AddRange(New ToolStripItem() {Me.MenuItemArchivo, Me.MenuItemAyuda})
+        Me.MenuItemArchivo.DropDownItems.AddRange(New ToolStripItem() {Me.MenuItemNuevo, Me.MenuItemAbrir, Me.toolStripSeparator, Me.MenuItemGuardarComo, Me.MenuItemGuardarGraficoComo, Me.MenuItemExportar, Me.toolStripSeparator1, Me.MenuItemSalir})
+        Me.MenuItemArchivo.Text = "&Archivo"
+        Me.MenuItemNuevo.Text = "&Nuevo"
+        Me.MenuItemAbrir.Text = "&Abrir..."
+        Me.MenuItemGuardarComo.Text = "&Guardar como..."
+        Me.MenuItemGuardarGraficoComo.Text = "Guardar &gráfico como..."
+        Me.MenuItemExportar.DropDownItems.AddRange(New ToolStripItem() {Me.MenuItemExportarE, Me.MenuItemExportarXML})
+        Me.MenuItemExportar.Text = "&Exportar"
+        Me.MenuItemExportarE.Text = "Excel (CSV)..."
+        Me.MenuItemExportarXML.Text = "XML..."
+        Me.MenuItemSalir.Text = "&Salir"
+        Me.MenuItemAyuda.DropDownItems.AddRange(New ToolStripItem() {Me.MenuItemManual, Me.MenuItemBuy, Me.MenuItemActivar, Me.toolStripSeparator5, Me.MenuItemCreditos})
+        Me.MenuItemAyuda.Text = "A&yuda"
+        Me.MenuItemManual.Text = "&Manual"
+        Me.MenuItemBuy.Text = "&Comprar"
+        Me.MenuItemActivar.Text = "&Activar..."
+        Me.MenuItemCreditos.Text = "C&réditos"
+        '
+        'TabControl1
+        '
+        Me.TabControl1.Controls.Add(Me.TabPageData)
+        Me.TabControl1.Controls.Add(Me.TabPageGraph)
+        Me.TabControl1.Dock = DockStyle.Fill
+        '
+        'TabPageData
+        '
+        Me.TabPageData.Controls.AddRange(New Control() {Me.LabelHeader, Me.DataGridView, Me.LabelCapacidadCampo, Me.TextBoxCDC, Me.GroupBoxReserva, Me.CheckBoxSS, Me.LabelPrimerMes, Me.ComboBoxMes, Me.ButtonCalcular, Me.TextBoxDebugger})
+        Me.TabPageData.Text = "Datos"
+        Me.LabelHeader.AutoSize = True
+        Me.LabelHeader.Location = New Point(10, 10)
+        Me.LabelHeader.Text = "Escriba P y ETP de cada mes (mm) y pulse Calcular."
+        '
+        'DataGridView
+        '
+        Me.DataGridView.AllowUserToAddRows = False
+        Me.DataGridView.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
+        Me.DataGridView.Columns.Add("Mes", "Mes")
+        Me.DataGridView.Columns.Add("P", "P")
+        Me.DataGridView.Columns.Add("ETP", "ETP")
+        Me.DataGridView.Columns.Add("R", "R")
+        Me.DataGridView.Columns.Add("ETR", "ETR")
+        Me.DataGridView.Columns.Add("D", "D")
+        Me.DataGridView.Columns.Add("Ex", "Ex")
+        Me.DataGridView.Columns(0).ReadOnly = True
+        Me.DataGridView.Columns(3).ReadOnly = True
+        Me.DataGridView.Columns(4).ReadOnly = True
+        Me.DataGridView.Columns(5).ReadOnly = True
+        Me.DataGridView.Columns(6).ReadOnly = True
+        Me.DataGridView.Location = New Point(10, 35)
+        Me.DataGridView.Size = New Size(470, 340)
+        Me.LabelCapacidadCampo.AutoSize = True
+        Me.LabelCapacidadCampo.Location = New Point(490, 38)
+        Me.LabelCapacidadCampo.Text = "Capacidad de campo (mm):"
+        Me.TextBoxCDC.Location = New Point(650, 35)
+        '
+        'GroupBoxReserva
+        '
+        Me.GroupBoxReserva.Controls.AddRange(New Control() {Me.RadioButtonValorAbsolutoReserva, Me.TextBoxReservaInicioAno, Me.LabelValorAbsoluto, Me.RadioButtonTantoPorCientoCDC, Me.TextBoxTporCientoSaturacion, Me.LabelTantoporcientoCDC})
+        Me.GroupBoxReserva.Location = New Point(490, 70)
+        Me.GroupBoxReserva.Size = New Size(285, 85)
+        Me.GroupBoxReserva.Text = "Reserva al inicio"
+        Me.RadioButtonValorAbsolutoReserva.AutoSize = True
+        Me.RadioButtonValorAbsolutoReserva.Location = New Point(10, 22)
+        Me.RadioButtonValorAbsolutoReserva.Text = "Valor absoluto"
+        Me.TextBoxReservaInicioAno.Location = New Point(160, 20)
+        Me.LabelValorAbsoluto.AutoSize = True
+        Me.LabelValorAbsoluto.Location = New Point(262, 23)
+        Me.LabelValorAbsoluto.Text = "mm"
+        Me.RadioButtonTantoPorCientoCDC.AutoSize = True
+        Me.RadioButtonTantoPorCientoCDC.Location = New Point(10, 52)
+        Me.RadioButtonTantoPorCientoCDC.Text = "Porcentaje de la CDC"
+        Me.TextBoxTporCientoSaturacion.Location = New Point(160, 50)
+        Me.LabelTantoporcientoCDC.AutoSize = True
+        Me.LabelTantoporcientoCDC.Location = New Point(262, 53)
+        Me.LabelTantoporcientoCDC.Text = "%"
+        Me.CheckBoxSS.AutoSize = True
+        Me.CheckBoxSS.Location = New Point(490, 165)
+        Me.CheckBoxSS.Text = "Suelo saturado"
+        Me.LabelPrimerMes.AutoSize = True
+        Me.LabelPrimerMes.Location = New Point(490, 198)
+        Me.LabelPrimerMes.Text = "Primer mes:"
+        Me.ComboBoxMes.Items.AddRange(New Object() {"Enero", "Febrero", "Marzo", "Abril", "Mayo", "Junio", "Julio", "Agosto", "Septiembre", "Octubre", "Noviembre", "Diciembre"})
+        Me.ComboBoxMes.Location = New Point(650, 195)
+        Me.ButtonCalcular.Location = New Point(490, 235)
+        Me.ButtonCalcular.Text = "Calcular"
+        Me.TextBoxDebugger.Visible = False
+        '
+        'TabPageGraph
+        '
+        Me.TabPageGraph.Controls.AddRange(New Control() {Me.ChartISBH, Me.CheckBoxGraphRangeArea, Me.CheckBoxShowLegend, Me.CheckBoxLabelYValues})
+        Me.TabPageGraph.Text = "Gráfico"
+        Me.ChartISBH.ChartAreas.Add(New DataVisualization.Charting.ChartArea())
+        Me.ChartISBH.Legends.Add(New DataVisualization.Charting.Legend())
+        Me.ChartISBH.Location = New Point(10, 35)
+        Me.ChartISBH.Size = New Size(765, 340)
+        Me.CheckBoxGraphRangeArea.Location = New Point(10, 5)
+        Me.CheckBoxGraphRangeArea.Text = "Área"
+        Me.CheckBoxShowLegend.Checked = True
+        Me.CheckBoxShowLegend.Location = New Point(120, 5)
+        Me.CheckBoxShowLegend.Text = "Leyenda"
+        Me.CheckBoxLabelYValues.Location = New Point(230, 5)
+        Me.CheckBoxLabelYValues.Text = "Valores"
+        '
+        'WaterBalanceForm
+        '
+        Me.ClientSize = New Size(790, 435)
+        Me.Controls.Add(Me.TabControl1)
+        Me.Controls.Add(Me.MainMenu)
+        Me.MainMenuStrip = Me.MainMenu
+        Me.Text = "Balance hídrico"
     End Sub
     Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
     Friend WithEvents TabPageData As System.Windows.Forms.TabPage

@@ -47,15 +47,30 @@ Partial Class WaterBalanceForm
 
 #Region "FormEvents"
 
+    Private Sub WaterBalanceForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        Call Me.MenuItemNuevo_Click(sender, e)
+        If My.Settings.radioButton Then
+            RadioButtonValorAbsolutoReserva.Checked = True
+        Else
+            RadioButtonTantoPorCientoCDC.Checked = True
+        End If
+        isInitialized = True
+    End Sub
+
     Private Sub TabControl1_Selected(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.Selected
         If TabControl1.SelectedTab Is TabPageData Then
 
         ElseIf TabControl1.SelectedTab Is TabPageGraph Then
             ' The series are rebuilt on every switch to the graph tab, so columns added since the
             ' last visit appear.
-            Call Me.SetMonthRange(DataGridView.ColumnCount, DataGridView.RowCount)
-            Call WaterBalanceForm.FormatChartAxis(ChartISBH, StartMonth)
+            Call Me.DrawGraph()
         End If
+    End Sub
+
+    Private Sub DrawGraph()
+        Call Me.SetMonthRange(DataGridView.ColumnCount, DataGridView.RowCount)
+        Call WaterBalanceForm.FormatChartAxis(ChartISBH, StartMonth)
+        Call Me.HandleEvent(Me, EventArgs.Empty)
     End Sub
 
     Private Sub DataGridView_Sorted(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView.Sorted
@@ -71,7 +86,8 @@ Partial Class WaterBalanceForm
 
     End Sub
 
-    Private Sub DataGridView_UserDeletedRow(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView.UserDeletedRow
+    Private Sub DataGridView_UserDeletedRow(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView.UserDeletedRow, DataGridView.RowsRemoved
+        ' Mono's grid raises no UserDeletedRow when the user deletes a row, so RowsRemoved renames too.
         Call RefreshGrid()
     End Sub
 
@@ -83,6 +99,12 @@ Partial Class WaterBalanceForm
         ElseIf Not IsNumeric(e.KeyChar) AndAlso Not Char.IsControl(e.KeyChar) Then
             e.Handled = True
         End If
+    End Sub
+
+    Private Sub DataGridView_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DataGridView.EditingControlShowing
+        ' Keys typed into a cell reach its editing control, not the grid, so the filter goes there too.
+        RemoveHandler e.Control.KeyPress, AddressOf DataGridView_KeyDown
+        AddHandler e.Control.KeyPress, AddressOf DataGridView_KeyDown
     End Sub
 
     Private Sub DataGridView_RowHeadersWidthChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView.RowHeadersWidthChanged
@@ -136,7 +158,7 @@ Partial Class WaterBalanceForm
         capacityText = TextBoxCDC.Text
     End Sub
 
-    Private Sub radioButtonGuardado()
+    Private Sub radioButtonGuardado() Handles RadioButtonValorAbsolutoReserva.CheckedChanged, RadioButtonTantoPorCientoCDC.CheckedChanged
         Dim valor As Boolean
         ' If neither radio button is checked, valor keeps its default False and is saved the same
         ' as the percentage option.
@@ -166,10 +188,20 @@ Partial Class WaterBalanceForm
             If i.Equals(ComboBoxMes.SelectedItem) Then Exit For
         Next
         selectedMonth = cont
+        Call Me.RefreshGrid()
     End Sub
 #End Region
 
 #Region "FormFunctions"
+
+    ''' <summary>
+    ''' Names the rows from the chosen first month on, going on after Diciembre with Enero.
+    ''' </summary>
+    Private Sub RefreshGrid()
+        For i As Integer = 0 To DataGridView.RowCount - 1
+            DataGridView.Rows(i).Cells(0).Value = ComboBoxMes.Items((selectedMonth - 1 + i) Mod 12)
+        Next
+    End Sub
 
     Private Sub RemoveRowsFrom(ByVal startIndex As Integer)
         ' Runs RowCount - startIndex times and always removes at startIndex, because each removal
@@ -192,6 +224,9 @@ Partial Class WaterBalanceForm
             ' = 2, 251578 gives (3, 214, 186).
             ChartISBH.Series(i - 1).Color = Color.FromArgb(255, Color.FromArgb(i * 125789))
             ChartISBH.Series(i - 1).ChartType = DataVisualization.Charting.SeriesChartType.Line
+            For Each row As DataGridViewRow In DataGridView.Rows
+                If IsNumeric(row.Cells(i).Value) Then ChartISBH.Series(i - 1).Points.AddXY(row.Cells(0).Value, CDbl(row.Cells(i).Value))
+            Next
         Next
     End Sub
 
@@ -219,7 +254,15 @@ Partial Class WaterBalanceForm
     End Sub
 
     Private Sub MenuItemNuevo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemNuevo.Click
-
+        TextBoxCDC.Text = ""
+        TextBoxReservaInicioAno.Text = ""
+        TextBoxTporCientoSaturacion.Text = ""
+        CheckBoxSS.Checked = False
+        Call Me.RemoveRowsFrom(0)
+        DataGridView.Rows.Add(12)
+        ComboBoxMes.SelectedIndex = 0
+        Call Me.RefreshGrid()
+        isCalculated = False
     End Sub
 
     Private Sub MenuItemAbrir_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemAbrir.Click
