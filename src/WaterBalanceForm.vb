@@ -301,8 +301,38 @@ Partial Class WaterBalanceForm
 #Region "FormMethods"
 
     Private Sub ButtonCalcular_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonCalcular.Click
-
+        If saturationEditing AndAlso RadioButtonTantoPorCientoCDC.Checked Then
+            MessageBox.Show("El porcentaje de la CDC no es un número.", "Calcular")
+            Exit Sub
+        End If
+        fieldCapacity = ToNumber(TextBoxCDC.Text)
+        IsSaturated = CheckBoxSS.Checked
+        UseAbsoluteReserve = RadioButtonValorAbsolutoReserva.Checked
+        Reserve = ToNumber(TextBoxReservaInicioAno.Text)
+        Saturation = ToNumber(TextBoxTporCientoSaturacion.Text)
+        StartMonth = selectedMonth
+        If IsSaturated Then
+            reservePoint = fieldCapacity
+        ElseIf UseAbsoluteReserve Then
+            reservePoint = Reserve
+        Else
+            reservePoint = Saturation * fieldCapacity / 100
+        End If
+        Records = New List(Of MonthlyRecord)
+        For Each row As DataGridViewRow In DataGridView.Rows
+            Dim record As New MonthlyRecord With {.Month = row.Cells(0).Value, .P = ToNumber(row.Cells(1).Value), .ETP = ToNumber(row.Cells(2).Value)}
+            reservePoint = record.Calculate(reservePoint, fieldCapacity)
+            row.SetValues(record.Month, row.Cells(1).Value, row.Cells(2).Value, record.R, record.ETR, record.D, record.Ex)
+            Records.Add(record)
+        Next
+        isCalculated = True
     End Sub
+
+    ' An empty cell or box counts 0.
+    Private Shared Function ToNumber(ByVal value As Object) As Decimal
+        If IsNumeric(value) Then Return CDec(value)
+        Return 0
+    End Function
 
     Private Sub HandleSorted(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DataGridView.Sorted
 
