@@ -1,7 +1,4 @@
-''' <summary>
-''' One month of the water balance: its name, the inputs P and ETP, and the results R (reserve),
-''' ETR, D (deficit) and Ex (surplus).
-''' </summary>
+' One month of the water balance: P and ETP in, R (reserve), ETR, D (deficit) and Ex (surplus) out.
 Public Class MonthlyRecord
     Public Month As String
     Public P As Decimal
@@ -11,10 +8,7 @@ Public Class MonthlyRecord
     Public D As Decimal
     Public Ex As Decimal
 
-    ''' <summary>
-    ''' Works the month from the reserve the month before left and the field capacity, and returns
-    ''' the new reserve, which is the next month's starting reserve.
-    ''' </summary>
+    ' Returns R, the next month's starting reserve.
     Public Function Calculate(ByVal previousReserve As Decimal, ByVal fieldCapacity As Decimal) As Decimal
         Dim balance As Decimal = previousReserve + P - ETP
         R = Math.Min(Math.Max(balance, 0), fieldCapacity)

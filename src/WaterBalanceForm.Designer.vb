@@ -62,9 +62,6 @@ Partial Class WaterBalanceForm
         Me.CheckBoxLabelYValues = New CheckBox()
         Me.OpenFileDialog = New OpenFileDialog()
         Me.SaveFileDialog = New SaveFileDialog()
-        '
-        'MainMenu
-        '
         Me.MainMenu.Items.AddRange(New ToolStripItem() {Me.MenuItemArchivo, Me.MenuItemAyuda})
         Me.MenuItemArchivo.DropDownItems.AddRange(New ToolStripItem() {Me.MenuItemNuevo, Me.MenuItemAbrir, Me.toolStripSeparator, Me.MenuItemGuardarComo, Me.MenuItemGuardarGraficoComo, Me.MenuItemExportar, Me.toolStripSeparator1, Me.MenuItemSalir})
         Me.MenuItemArchivo.Text = "&Archivo"
@@ -83,23 +80,14 @@ Partial Class WaterBalanceForm
         Me.MenuItemBuy.Text = "&Comprar"
         Me.MenuItemActivar.Text = "&Activar..."
         Me.MenuItemCreditos.Text = "C&réditos"
-        '
-        'TabControl1
-        '
         Me.TabControl1.Controls.Add(Me.TabPageData)
         Me.TabControl1.Controls.Add(Me.TabPageGraph)
         Me.TabControl1.Dock = DockStyle.Fill
-        '
-        'TabPageData
-        '
         Me.TabPageData.Controls.AddRange(New Control() {Me.LabelHeader, Me.DataGridView, Me.LabelCapacidadCampo, Me.TextBoxCDC, Me.GroupBoxReserva, Me.CheckBoxSS, Me.LabelPrimerMes, Me.ComboBoxMes, Me.ButtonCalcular, Me.TextBoxDebugger})
         Me.TabPageData.Text = "Datos"
         Me.LabelHeader.AutoSize = True
         Me.LabelHeader.Location = New Point(10, 10)
         Me.LabelHeader.Text = "Escriba P y ETP de cada mes (mm) y pulse Calcular."
-        '
-        'DataGridView
-        '
         Me.DataGridView.AllowUserToAddRows = False
         Me.DataGridView.AutoSizeColumnsMode = DataGridViewAutoSizeColumnsMode.Fill
         Me.DataGridView.Columns.Add("Mes", "Mes")
@@ -120,9 +108,6 @@ Partial Class WaterBalanceForm
         Me.LabelCapacidadCampo.Location = New Point(490, 38)
         Me.LabelCapacidadCampo.Text = "Capacidad de campo (mm):"
         Me.TextBoxCDC.Location = New Point(650, 35)
-        '
-        'GroupBoxReserva
-        '
         Me.GroupBoxReserva.Controls.AddRange(New Control() {Me.RadioButtonValorAbsolutoReserva, Me.TextBoxReservaInicioAno, Me.LabelValorAbsoluto, Me.RadioButtonTantoPorCientoCDC, Me.TextBoxTporCientoSaturacion, Me.LabelTantoporcientoCDC})
         Me.GroupBoxReserva.Location = New Point(490, 70)
         Me.GroupBoxReserva.Size = New Size(285, 85)
@@ -152,9 +137,6 @@ Partial Class WaterBalanceForm
         Me.ButtonCalcular.Location = New Point(490, 235)
         Me.ButtonCalcular.Text = "Calcular"
         Me.TextBoxDebugger.Visible = False
-        '
-        'TabPageGraph
-        '
         Me.TabPageGraph.Controls.AddRange(New Control() {Me.ChartISBH, Me.CheckBoxGraphRangeArea, Me.CheckBoxShowLegend, Me.CheckBoxLabelYValues})
         Me.TabPageGraph.Text = "Gráfico"
         Me.ChartISBH.ChartAreas.Add(New DataVisualization.Charting.ChartArea())
@@ -168,9 +150,6 @@ Partial Class WaterBalanceForm
         Me.CheckBoxShowLegend.Text = "Leyenda"
         Me.CheckBoxLabelYValues.Location = New Point(230, 5)
         Me.CheckBoxLabelYValues.Text = "Valores"
-        '
-        'WaterBalanceForm
-        '
         Me.ClientSize = New Size(790, 435)
         Me.Controls.Add(Me.TabControl1)
         Me.Controls.Add(Me.MainMenu)

@@ -1,6 +1,5 @@
-' Stand-in for System.Windows.Forms.DataVisualization.Charting, compiled off Windows only: Mono's own
-' throws NotImplementedException when a chart area or a series is added. It keeps what is set on it,
-' paints each series as a polyline in its colour scaled to the control, and saves that as a PNG.
+' Stand-in for System.Windows.Forms.DataVisualization off Windows, where Mono's cannot add a chart area
+' or a series: it keeps what is set, draws each series as a line scaled to the control and saves a PNG.
 Namespace Global.System.Windows.Forms.DataVisualization.Charting
 
     Public Enum SeriesChartType
@@ -19,20 +18,15 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
         Public ReadOnly Series As New SeriesCollection
 
         Protected Overrides Sub OnPaint(ByVal e As PaintEventArgs)
-            Call Me.Draw(e.Graphics)
-        End Sub
-
-        Private Sub Draw(ByVal graphics As Graphics)
             Dim top As Double = Math.Max(1, Me.Series.SelectMany(Function(s) s.Points).Select(Function(p) p.YValues(0)).DefaultIfEmpty().Max())
-            For Each s In Me.Series
-                Dim points = s.Points.Select(Function(p, i) New PointF(CSng(i * Width / Math.Max(1, s.Points.Count - 1)), CSng(Height - p.YValues(0) * Height / top))).ToArray()
-                If points.Length > 1 Then graphics.DrawLines(New Pen(s.Color), points)
+            For Each s In Me.Series.Where(Function(x) x.Points.Count > 1)
+                e.Graphics.DrawLines(New Pen(s.Color), s.Points.Select(Function(p, i) New PointF(i * Width \ (s.Points.Count - 1), CSng(Height - p.YValues(0) * Height / top))).ToArray())
             Next
         End Sub
 
         Public Sub SaveImage(ByVal fileName As String, ByVal format As ChartImageFormat)
             Using image As New Bitmap(Width, Height)
-                Call Me.Draw(Graphics.FromImage(image))
+                Call Me.DrawToBitmap(image, ClientRectangle)
                 image.Save(fileName, Imaging.ImageFormat.Png)
             End Using
         End Sub
@@ -42,9 +36,8 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
         Inherits List(Of Series)
 
         Public Overloads Function Add(ByVal name As String) As Series
-            Dim added As New Series With {.Name = name}
-            Me.Add(added)
-            Return added
+            Add = New Series With {.Name = name}
+            Me.Add(Add)
         End Function
     End Class
 
@@ -60,7 +53,7 @@ Namespace Global.System.Windows.Forms.DataVisualization.Charting
         Inherits List(Of DataPoint)
 
         Public Sub AddXY(ByVal xValue As Object, ByVal yValue As Double)
-            Me.Add(New DataPoint With {.AxisLabel = CStr(xValue), .YValues = {yValue}})
+            Me.Add(New DataPoint With {.AxisLabel = xValue, .YValues = {yValue}})
         End Sub
     End Class
 
