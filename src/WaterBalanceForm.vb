@@ -73,6 +73,11 @@ Partial Class WaterBalanceForm
         Call Me.HandleEvent(Me, EventArgs.Empty)
     End Sub
 
+    Friend Sub SaveGraph(ByVal fileName As String)
+        Call Me.DrawGraph()
+        ChartISBH.SaveImage(fileName, ChartImageFormat.Png)
+    End Sub
+
     Private Sub DataGridView_Sorted(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView.Sorted
 
     End Sub
@@ -194,9 +199,7 @@ Partial Class WaterBalanceForm
 
 #Region "FormFunctions"
 
-    ''' <summary>
-    ''' Names the rows from the chosen first month on, going on after Diciembre with Enero.
-    ''' </summary>
+    ' Names the rows from the first month on, Enero after Diciembre.
     Private Sub RefreshGrid()
         For i As Integer = 0 To DataGridView.RowCount - 1
             DataGridView.Rows(i).Cells(0).Value = ComboBoxMes.Items((selectedMonth - 1 + i) Mod 12)
@@ -250,7 +253,8 @@ Partial Class WaterBalanceForm
 
 #Region "MenuItemsEvents"
     Private Sub MenuItemActivar_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemActivar.Click
-
+        Dim key As String = InputBox("Clave de activación:", "Activar")
+        If key <> "" AndAlso Not LicenseServer.Activate(key) Then MessageBox.Show("La clave no es válida.", "Activar")
     End Sub
 
     Private Sub MenuItemNuevo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemNuevo.Click
@@ -266,19 +270,32 @@ Partial Class WaterBalanceForm
     End Sub
 
     Private Sub MenuItemAbrir_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemAbrir.Click
-
+        If AskFile(OpenFileDialog, "Balance|*.txt") Then Call Me.OpenDocument(OpenFileDialog.FileName)
     End Sub
 
     Private Sub MenuItemGuardarComo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemGuardarComo.Click
-
+        If AskFile(SaveFileDialog, "Balance|*.txt") Then Call Me.SaveDocument(SaveFileDialog.FileName)
     End Sub
 
     Private Sub MenuItemExportarXML_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemExportarXML.Click
-
+        If Not isCalculated Then
+            MessageBox.Show("Pulse Calcular antes de exportar.", "Exportar XML")
+        ElseIf AskFile(SaveFileDialog, "XML|*.xml") Then
+            Call Me.ExportXml(SaveFileDialog.FileName)
+        End If
     End Sub
 
     Private Sub MenuItemExportarE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemExportarE.Click
+        If AskFile(SaveFileDialog, "Excel (CSV)|*.csv") Then Call Me.ExportCsv(SaveFileDialog.FileName)
+    End Sub
 
+    Private Shared Function AskFile(ByVal dialog As FileDialog, ByVal filter As String) As Boolean
+        dialog.Filter = filter
+        Return dialog.ShowDialog() = DialogResult.OK
+    End Function
+
+    Private Sub MenuItemGuardarGraficoComo_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemGuardarGraficoComo.Click
+        If AskFile(SaveFileDialog, "PNG|*.png") Then Call Me.SaveGraph(SaveFileDialog.FileName)
     End Sub
 
     Private Sub MenuItemSalir_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemSalir.Click
@@ -286,19 +303,63 @@ Partial Class WaterBalanceForm
     End Sub
 
     Private Sub MenuItemManual_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemManual.Click
-
+        MessageBox.Show(IO.File.ReadAllText(IO.Path.Combine(Application.StartupPath, "Manual.txt")), "Manual")
     End Sub
 
     Private Sub MenuItemBuy_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemBuy.Click
-
+        If Not LicenseServer.Purchase() Then MessageBox.Show("La compra no se ha completado.", "Comprar")
     End Sub
 
     Private Sub MenuItemCreditos_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MenuItemCreditos.Click
-
+        MessageBox.Show(Application.ProductName & " " & Application.ProductVersion, "Créditos")
     End Sub
 #End Region
 
 #Region "FormMethods"
+
+    ' A line of parameters, then each row's P and ETP.
+    Friend Sub SaveDocument(ByVal fileName As String)
+        Dim lines As New List(Of String)
+        lines.Add(String.Join(";", TextBoxCDC.Text, RadioButtonValorAbsolutoReserva.Checked, TextBoxReservaInicioAno.Text, TextBoxTporCientoSaturacion.Text, CheckBoxSS.Checked, ComboBoxMes.SelectedIndex))
+        For Each row As DataGridViewRow In DataGridView.Rows
+            lines.Add(row.Cells(1).Value & ";" & row.Cells(2).Value)
+        Next
+        IO.File.WriteAllLines(fileName, lines)
+    End Sub
+
+    Friend Sub OpenDocument(ByVal fileName As String)
+        Dim lines() As String = IO.File.ReadAllLines(fileName)
+        Dim values() As String = lines(0).Split(";"c)
+        TextBoxCDC.Text = values(0)
+        RadioButtonValorAbsolutoReserva.Checked = CBool(values(1))
+        RadioButtonTantoPorCientoCDC.Checked = Not CBool(values(1))
+        TextBoxReservaInicioAno.Text = values(2)
+        TextBoxTporCientoSaturacion.Text = values(3)
+        CheckBoxSS.Checked = CBool(values(4))
+        Call Me.RemoveRowsFrom(0)
+        For Each line As String In lines.Skip(1)
+            DataGridView.Rows.Add((";" & line).Split(";"c))
+        Next
+        ComboBoxMes.SelectedIndex = CInt(values(5))
+        Call Me.RefreshGrid()
+        isCalculated = False
+    End Sub
+
+    Friend Sub ExportCsv(ByVal fileName As String)
+        Dim lines As New List(Of String)
+        lines.Add(String.Join(";", DataGridView.Columns.Cast(Of DataGridViewColumn).Select(Function(c) c.HeaderText)))
+        For Each row As DataGridViewRow In DataGridView.Rows
+            lines.Add(String.Join(";", row.Cells.Cast(Of DataGridViewCell).Select(Function(c) c.Value)))
+        Next
+        IO.File.WriteAllLines(fileName, lines)
+    End Sub
+
+    Friend Sub ExportXml(ByVal fileName As String)
+        ExportPath = fileName
+        Using writer As New IO.StreamWriter(fileName)
+            Call New Xml.Serialization.XmlSerializer(GetType(List(Of MonthlyRecord))).Serialize(writer, Records)
+        End Using
+    End Sub
 
     Private Sub ButtonCalcular_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ButtonCalcular.Click
         If saturationEditing AndAlso RadioButtonTantoPorCientoCDC.Checked Then
@@ -338,8 +399,12 @@ Partial Class WaterBalanceForm
 
     End Sub
 
-    Private Sub HandleEvent(ByVal sender As System.Object, ByVal e As System.EventArgs)
-
+    Private Sub HandleEvent(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxGraphRangeArea.CheckedChanged, CheckBoxShowLegend.CheckedChanged, CheckBoxLabelYValues.CheckedChanged
+        ChartISBH.Legends(0).Enabled = CheckBoxShowLegend.Checked
+        For Each series As Series In ChartISBH.Series
+            series.IsValueShownAsLabel = CheckBoxLabelYValues.Checked
+            series.ChartType = If(CheckBoxGraphRangeArea.Checked, SeriesChartType.Area, SeriesChartType.Line)
+        Next
     End Sub
 
 #End Region
