@@ -64,22 +64,22 @@ Partial Class WaterBalanceForm
         Me.SaveFileDialog = New SaveFileDialog()
         Me.MainMenu.Items.AddRange(New ToolStripItem() {Me.MenuItemArchivo, Me.MenuItemAyuda})
         Me.MenuItemArchivo.DropDownItems.AddRange(New ToolStripItem() {Me.MenuItemNuevo, Me.MenuItemAbrir, Me.toolStripSeparator, Me.MenuItemGuardarComo, Me.MenuItemGuardarGraficoComo, Me.MenuItemExportar, Me.toolStripSeparator1, Me.MenuItemSalir})
-        Me.MenuItemArchivo.Text = "&Archivo"
-        Me.MenuItemNuevo.Text = "&Nuevo"
-        Me.MenuItemAbrir.Text = "&Abrir..."
-        Me.MenuItemGuardarComo.Text = "&Guardar como..."
-        Me.MenuItemGuardarGraficoComo.Text = "Guardar &gráfico como..."
+        Me.MenuItemArchivo.Text = "Archivo"
+        Me.MenuItemNuevo.Text = "Nuevo"
+        Me.MenuItemAbrir.Text = "Abrir..."
+        Me.MenuItemGuardarComo.Text = "Guardar como..."
+        Me.MenuItemGuardarGraficoComo.Text = "Guardar gráfico como..."
         Me.MenuItemExportar.DropDownItems.AddRange(New ToolStripItem() {Me.MenuItemExportarE, Me.MenuItemExportarXML})
-        Me.MenuItemExportar.Text = "&Exportar"
+        Me.MenuItemExportar.Text = "Exportar"
         Me.MenuItemExportarE.Text = "Excel (CSV)..."
         Me.MenuItemExportarXML.Text = "XML..."
-        Me.MenuItemSalir.Text = "&Salir"
+        Me.MenuItemSalir.Text = "Salir"
         Me.MenuItemAyuda.DropDownItems.AddRange(New ToolStripItem() {Me.MenuItemManual, Me.MenuItemBuy, Me.MenuItemActivar, Me.toolStripSeparator5, Me.MenuItemCreditos})
-        Me.MenuItemAyuda.Text = "A&yuda"
-        Me.MenuItemManual.Text = "&Manual"
-        Me.MenuItemBuy.Text = "&Comprar"
-        Me.MenuItemActivar.Text = "&Activar..."
-        Me.MenuItemCreditos.Text = "C&réditos"
+        Me.MenuItemAyuda.Text = "Ayuda"
+        Me.MenuItemManual.Text = "Manual"
+        Me.MenuItemBuy.Text = "Comprar"
+        Me.MenuItemActivar.Text = "Activar..."
+        Me.MenuItemCreditos.Text = "Créditos"
         Me.TabControl1.Controls.Add(Me.TabPageData)
         Me.TabControl1.Controls.Add(Me.TabPageGraph)
         Me.TabControl1.Dock = DockStyle.Fill

@@ -92,7 +92,7 @@ Partial Class WaterBalanceForm
     End Sub
 
     Private Sub DataGridView_UserDeletedRow(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView.UserDeletedRow, DataGridView.RowsRemoved
-        ' Mono's grid raises no UserDeletedRow when the user deletes a row, so RowsRemoved renames too.
+        ' Mono's grid raises no UserDeletedRow, so RowsRemoved renames too.
         Call RefreshGrid()
     End Sub
 
@@ -107,7 +107,7 @@ Partial Class WaterBalanceForm
     End Sub
 
     Private Sub DataGridView_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DataGridView.EditingControlShowing
-        ' Keys typed into a cell reach its editing control, not the grid, so the filter goes there too.
+        ' Typed keys reach the cell's editing control, not the grid.
         RemoveHandler e.Control.KeyPress, AddressOf DataGridView_KeyDown
         AddHandler e.Control.KeyPress, AddressOf DataGridView_KeyDown
     End Sub

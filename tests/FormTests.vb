@@ -119,17 +119,18 @@ Public Class FormTests
     <Fact>
     Public Sub GraphTabDrawsTheGridWithTheOptions()
         Using form As WaterBalanceForm = Calculated()
+            form.TabControl1.SelectedTab = form.TabPageGraph
             form.CheckBoxGraphRangeArea.Checked = True
             form.CheckBoxShowLegend.Checked = False
             form.CheckBoxLabelYValues.Checked = True
+            Assert.False(form.ChartISBH.Legends(0).Enabled)
+            form.TabControl1.SelectedTab = form.TabPageData
             form.TabControl1.SelectedTab = form.TabPageGraph
             Dim series = form.ChartISBH.Series
             Assert.Equal("P,ETP,R,ETR,D,Ex", String.Join(",", series.Select(Function(s) s.Name)))
-            Assert.Equal(3, series(0).Points.Count)
-            Assert.Equal(12, series(5).Points.Count)
+            Assert.Equal("3,12", series(0).Points.Count & "," & series(5).Points.Count)
             Assert.Equal("Marzo 25", series(4).Points(2).AxisLabel & " " & series(4).Points(2).YValues(0))
             Assert.True(series.All(Function(s) s.ChartType = SeriesChartType.Area And s.IsValueShownAsLabel))
-            Assert.False(form.ChartISBH.Legends(0).Enabled)
         End Using
     End Sub
 
