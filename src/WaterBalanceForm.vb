@@ -96,7 +96,7 @@ Partial Class WaterBalanceForm
         Call RefreshGrid()
     End Sub
 
-    Private Sub DataGridView_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles DataGridView.KeyPress
+    Private Sub DataGridView_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles DataGridView.KeyPress
         ' The decimal key is compared with the first character of the current culture's separator,
         ' and that key passes. Digits and control keys such as Backspace also pass; every other
         ' key is swallowed.
@@ -108,8 +108,8 @@ Partial Class WaterBalanceForm
 
     Private Sub DataGridView_EditingControlShowing(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewEditingControlShowingEventArgs) Handles DataGridView.EditingControlShowing
         ' Typed keys reach the cell's editing control, not the grid.
-        RemoveHandler e.Control.KeyPress, AddressOf DataGridView_KeyDown
-        AddHandler e.Control.KeyPress, AddressOf DataGridView_KeyDown
+        RemoveHandler e.Control.KeyPress, AddressOf DataGridView_KeyPress
+        AddHandler e.Control.KeyPress, AddressOf DataGridView_KeyPress
     End Sub
 
     Private Sub DataGridView_RowHeadersWidthChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataGridView.RowHeadersWidthChanged
@@ -129,7 +129,7 @@ Partial Class WaterBalanceForm
         saturationEditing = True
     End Sub
 
-    Private Sub Double_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxTporCientoSaturacion.KeyPress
+    Private Sub TextBoxTporCientoSaturacion_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles TextBoxTporCientoSaturacion.KeyPress
         If e.KeyChar = CChar(Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator) Then
         ElseIf Not IsNumeric(e.KeyChar) AndAlso Not Char.IsControl(e.KeyChar) Then
             e.Handled = True
