@@ -68,9 +68,9 @@ Partial Class WaterBalanceForm
     End Sub
 
     Private Sub DrawGraph()
-        Call Me.SetMonthRange(DataGridView.ColumnCount, DataGridView.RowCount)
+        Call Me.FillChartSeries(DataGridView.ColumnCount, DataGridView.RowCount)
         Call WaterBalanceForm.FormatChartAxis(ChartISBH, StartMonth)
-        Call Me.HandleEvent(Me, EventArgs.Empty)
+        Call Me.ApplyGraphOptions(Me, EventArgs.Empty)
     End Sub
 
     Friend Sub SaveGraph(ByVal fileName As String)
@@ -159,7 +159,7 @@ Partial Class WaterBalanceForm
     Private Sub TextBoxCDC_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles TextBoxCDC.LostFocus
         ' Skips the chart rebuild until the form is initialized.
         If Not isInitialized Then Exit Sub
-        Call Me.SetMonthRange(DataGridView.RowCount, DataGridView.ColumnCount)
+        Call Me.FillChartSeries(DataGridView.RowCount, DataGridView.ColumnCount)
         capacityText = TextBoxCDC.Text
     End Sub
 
@@ -218,7 +218,7 @@ Partial Class WaterBalanceForm
     ''' Clears every series and adds one line series per grid column from index 1 on, so series i -
     ''' 1 always pairs with column i. Column 0 never gets a series.
     ''' </summary>
-    Public Sub SetMonthRange(ByVal startIndex As Integer, ByVal endIndex As Integer)
+    Public Sub FillChartSeries(ByVal startIndex As Integer, ByVal endIndex As Integer)
         ChartISBH.Series.Clear()
         For i As Integer = 1 To DataGridView.Columns.Count - 1
             ChartISBH.Series.Add(DataGridView.Columns(i).Name)
@@ -399,7 +399,7 @@ Partial Class WaterBalanceForm
 
     End Sub
 
-    Private Sub HandleEvent(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxGraphRangeArea.CheckedChanged, CheckBoxShowLegend.CheckedChanged, CheckBoxLabelYValues.CheckedChanged
+    Private Sub ApplyGraphOptions(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CheckBoxGraphRangeArea.CheckedChanged, CheckBoxShowLegend.CheckedChanged, CheckBoxLabelYValues.CheckedChanged
         ChartISBH.Legends(0).Enabled = CheckBoxShowLegend.Checked
         For Each series As Series In ChartISBH.Series
             series.IsValueShownAsLabel = CheckBoxLabelYValues.Checked
