@@ -27,7 +27,7 @@ Partial Class WaterBalanceForm
         Me.MenuItemGuardarComo = New ToolStripMenuItem()
         Me.MenuItemGuardarGraficoComo = New ToolStripMenuItem()
         Me.MenuItemExportar = New ToolStripMenuItem()
-        Me.MenuItemExportarE = New ToolStripMenuItem()
+        Me.MenuItemExportarExcel = New ToolStripMenuItem()
         Me.MenuItemExportarXML = New ToolStripMenuItem()
         Me.toolStripSeparator1 = New ToolStripSeparator()
         Me.MenuItemSalir = New ToolStripMenuItem()
@@ -69,9 +69,9 @@ Partial Class WaterBalanceForm
         Me.MenuItemAbrir.Text = "Abrir..."
         Me.MenuItemGuardarComo.Text = "Guardar como..."
         Me.MenuItemGuardarGraficoComo.Text = "Guardar gráfico como..."
-        Me.MenuItemExportar.DropDownItems.AddRange(New ToolStripItem() {Me.MenuItemExportarE, Me.MenuItemExportarXML})
+        Me.MenuItemExportar.DropDownItems.AddRange(New ToolStripItem() {Me.MenuItemExportarExcel, Me.MenuItemExportarXML})
         Me.MenuItemExportar.Text = "Exportar"
-        Me.MenuItemExportarE.Text = "Excel (CSV)..."
+        Me.MenuItemExportarExcel.Text = "Excel (CSV)..."
         Me.MenuItemExportarXML.Text = "XML..."
         Me.MenuItemSalir.Text = "Salir"
         Me.MenuItemAyuda.DropDownItems.AddRange(New ToolStripItem() {Me.MenuItemManual, Me.MenuItemBuy, Me.MenuItemActivar, Me.toolStripSeparator5, Me.MenuItemCreditos})
@@ -190,7 +190,7 @@ Partial Class WaterBalanceForm
     Friend WithEvents MenuItemActivar As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents toolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
     Friend WithEvents MenuItemCreditos As System.Windows.Forms.ToolStripMenuItem
-    Friend WithEvents MenuItemExportarE As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents MenuItemExportarExcel As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents MenuItemExportarXML As System.Windows.Forms.ToolStripMenuItem
     Friend WithEvents OpenFileDialog As System.Windows.Forms.OpenFileDialog
     Friend WithEvents SaveFileDialog As System.Windows.Forms.SaveFileDialog

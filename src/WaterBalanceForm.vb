@@ -285,7 +285,7 @@ Partial Class WaterBalanceForm
         End If
     End Sub
 
-    Private Sub MenuItemExportarE_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemExportarE.Click
+    Private Sub MenuItemExportarExcel_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItemExportarExcel.Click
         If AskFile(SaveFileDialog, "Excel (CSV)|*.csv") Then Call Me.ExportCsv(SaveFileDialog.FileName)
     End Sub
 
