@@ -355,7 +355,6 @@ Partial Class WaterBalanceForm
     End Sub
 
     Friend Sub ExportXml(ByVal fileName As String)
-        ExportPath = fileName
         Using writer As New IO.StreamWriter(fileName)
             Call New Xml.Serialization.XmlSerializer(GetType(List(Of MonthlyRecord))).Serialize(writer, Records)
         End Using
